@@ -1,0 +1,129 @@
+using System;
+using System.Collections.Generic;
+using System.Net;
+
+namespace Dorrarix
+{
+    public class TrafficMonitor
+    {
+        #region Variables
+
+        private ClassLibrary1.RawSocket myRawSock;
+
+        private double ttotal;
+        private double ttotal2;
+
+        private string IPString = "10.10.10.10";
+
+        #endregion
+
+        public TrafficMonitor()
+        {
+            // Load creates the socket and subscribes DataArrival, so it must run before Run.
+            MMainForm_Load();
+            RRUNN();
+        }
+
+        #region Core
+
+        public void MMainForm_Load()
+        {
+            try
+            {
+
+                IPHostEntry IPHost = Dns.Resolve(Dns.GetHostName());
+                if (IPHost.AddressList.Length > 0)
+                {
+                    // The loop leaves the last listed address in IPString; with no addresses the
+                    // default stays.
+                    foreach (IPAddress ip in IPHost.AddressList)
+                    {
+                        IPString = ip.ToString();
+                    }
+                }
+
+                myRawSock = new ClassLibrary1.RawSocket();
+
+                myRawSock.CreateAndBindSocket(IPString);
+
+                myRawSock.PacketArrival +=
+                 new ClassLibrary1.RawSocket.PacketArrivedEventHandler(
+                 this.DataArrival);
+            }
+            catch
+            {
+
+            }
+        }
+
+        public void shutdownconnection()
+        {
+            try
+            {
+                myRawSock.KeepRunning = false;
+
+                myRawSock.Shutdown();
+
+            }
+            catch
+            {
+
+            }
+        }
+
+        private void DataArrival(object sender,
+                 ClassLibrary1.RawSocket.PacketArrivedEventArgs e)
+        {
+            try
+            {
+                // Counts only packets addressed to this host whose sender differs from it in the
+                // first two octets.
+                if (e.DestinationAddress == IPString && string.Compare(IPStringCutter(e.OriginationAddress), IPStringCutter(IPString)) != 0)
+                {
+
+                    ttotal = ttotal + e.PacketLength;
+                    ttotal2 = ttotal2 + e.MessageLength;
+                }
+            }
+            catch { }
+
+        }
+
+        public void RRUNN()
+        {
+            try{
+                myRawSock.KeepRunning = true;
+
+                myRawSock.Run();
+
+            }catch{}
+        }
+
+        public string IPStringCutter(string ddd)
+        {
+            try
+            {
+                ddd = ddd.Remove(ddd.LastIndexOf("."), ddd.Length - ddd.LastIndexOf("."));
+                ddd = ddd.Remove(ddd.LastIndexOf("."), ddd.Length - ddd.LastIndexOf("."));
+                return ddd;
+            }
+            catch {
+                return "";
+            }
+        }
+
+        #endregion
+
+        public double getttotalBytes()
+        {
+            return ttotal;
+        }
+
+        public void resetTotalbytes()
+        {
+            // Only the packet-length total is cleared.
+            ttotal = 0;
+        }
+
+    }
+}
