@@ -62,7 +62,7 @@ Partial Public Class Form1
     Dim int_RecursionCounter As Integer
     Dim bl_logoffdialogue As Boolean = False
     Dim int_ScreensaverWindowHandle As Integer
-    Dim myPacketListenerClass As New Dorrarix.Class1
+    Dim myPacketListenerClass As New Dorrarix.TrafficMonitor
 
     '*****************************
     'global variables for bandwidth control.
