@@ -221,7 +221,7 @@ Partial Public Class Form1
         Me.lblfeedback.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.lblfeedback.Location = New System.Drawing.Point(6, 45)
         Me.lblfeedback.Name = "lblfeedback"
-        Me.lblfeedback.Size = New System.Drawing.Size(272, 16)
+        Me.lblfeedback.Size = New System.Drawing.Size(272, 18)
         Me.lblfeedback.TabIndex = 8
         '
         'Rdowillpayafter
@@ -604,7 +604,7 @@ Partial Public Class Form1
         Me.lblFeedbackB.ForeColor = System.Drawing.Color.Red
         Me.lblFeedbackB.Location = New System.Drawing.Point(24, 16)
         Me.lblFeedbackB.Name = "lblFeedbackB"
-        Me.lblFeedbackB.Size = New System.Drawing.Size(368, 16)
+        Me.lblFeedbackB.Size = New System.Drawing.Size(368, 18)
         Me.lblFeedbackB.TabIndex = 10
         '
         'txtUsername
@@ -880,6 +880,7 @@ Partial Public Class Form1
         '
         Me.AcceptButton = Me.cmdlogon
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.AutoScale = False
         Me.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.ClientSize = New System.Drawing.Size(1036, 780)
         Me.Controls.Add(Me.Panel3)
