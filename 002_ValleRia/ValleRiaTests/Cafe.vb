@@ -1,6 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
-
 ''' <summary>
 ''' What answers on the settings' port: the cafe server stand-in with the accounts of accounts.txt,
 ''' or a listener of the tests' own that gives every request the same reply.

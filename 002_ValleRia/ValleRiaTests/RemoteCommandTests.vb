@@ -1,5 +1,3 @@
-Imports System.Net.Sockets
-
 Public Class RemoteCommandTests
     Inherits FormTest
 

@@ -1,6 +1,3 @@
-Imports System.Net.Sockets
-Imports Microsoft.Win32
-
 Public Class StartTests
     Inherits FormTest
 

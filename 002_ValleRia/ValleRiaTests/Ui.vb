@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Runs the program's own Form1, its default instance as the other forms reach it, on a UI thread
 ''' of its own, with the settings made afresh from database1.sql.

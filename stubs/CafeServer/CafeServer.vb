@@ -1,10 +1,7 @@
 ' Stand-in for the cafe's server, which is not part of this repository. It answers ValleRia's
-' messages (see PROTOCOL in the README) from the accounts in a text file (accounts.txt), keeps
-' what the clients report, and takes the operator's commands on its standard input.
-Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Threading
+' messages (one string each: fields, a two-digit code, then "dzin") from the accounts in a text
+' file (accounts.txt), keeps what the clients report, and takes the operator's commands on its
+' standard input.
 
 Public Class Server
 

@@ -2,8 +2,6 @@
 ' the members ClsMDBConn and Module1 call and hands their SQL on as it is, with its ? parameters in
 ' order, to SQLite (Mono.Data.Sqlite) on the file that the connection string's Data Source names.
 ' A missing file is created from the SQL script of the same name beside it (database1.sql).
-Imports System.IO
-Imports Mono.Data.Sqlite
 
 Public Class OleDbConnection
     Implements IDisposable
