@@ -31,6 +31,7 @@ Module Cafe
                                                 End Using
                                             Loop
                                         Catch ex As SocketException
+                                        Catch ex As ObjectDisposedException
                                         End Try
                                     End Sub)
         answering.IsBackground = True
