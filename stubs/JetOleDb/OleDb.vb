@@ -10,12 +10,12 @@ Public Class OleDbConnection
     Friend Connection As SqliteConnection
 
     Public Sub Open()
-        Dim file As String = DataSource()
-        Dim create As Boolean = Not System.IO.File.Exists(file)
-        Connection = New SqliteConnection("Data Source=" & file)
+        Dim dataFile As String = DataSource()
+        Dim create As Boolean = Not File.Exists(dataFile)
+        Connection = New SqliteConnection("Data Source=" & dataFile)
         Connection.Open()
         If create Then
-            Using command As New SqliteCommand(System.IO.File.ReadAllText(Path.ChangeExtension(file, ".sql")), Connection)
+            Using command As New SqliteCommand(File.ReadAllText(Path.ChangeExtension(dataFile, ".sql")), Connection)
                 command.ExecuteNonQuery()
             End Using
         End If
