@@ -13,12 +13,12 @@ Partial Class frmDisclaimer
         Me.rtbDisclaimer.Location = New System.Drawing.Point(8, 8)
         Me.rtbDisclaimer.Name = "rtbDisclaimer"
         Me.rtbDisclaimer.ReadOnly = True
-        Me.rtbDisclaimer.Size = New System.Drawing.Size(576, 400)
+        Me.rtbDisclaimer.Size = New System.Drawing.Size(576, 368)
         Me.rtbDisclaimer.TabStop = False
         '
         'btnAccept
         '
-        Me.btnAccept.Location = New System.Drawing.Point(200, 416)
+        Me.btnAccept.Location = New System.Drawing.Point(200, 384)
         Me.btnAccept.Name = "btnAccept"
         Me.btnAccept.Size = New System.Drawing.Size(88, 32)
         Me.btnAccept.TabIndex = 0
@@ -26,7 +26,7 @@ Partial Class frmDisclaimer
         '
         'btnDecline
         '
-        Me.btnDecline.Location = New System.Drawing.Point(304, 416)
+        Me.btnDecline.Location = New System.Drawing.Point(304, 384)
         Me.btnDecline.Name = "btnDecline"
         Me.btnDecline.Size = New System.Drawing.Size(88, 32)
         Me.btnDecline.TabIndex = 1
@@ -34,7 +34,7 @@ Partial Class frmDisclaimer
         '
         'frmDisclaimer
         '
-        Me.ClientSize = New System.Drawing.Size(592, 456)
+        Me.ClientSize = New System.Drawing.Size(592, 440)
         Me.ControlBox = False
         Me.Controls.Add(Me.rtbDisclaimer)
         Me.Controls.Add(Me.btnAccept)
