@@ -20,16 +20,21 @@ Public Class RemoteCommandTests
         IO.File.Copy(Path.Combine(Application.StartupPath, "ValleRia.exe"), Path.Combine(folder, "ValleRia.exe"))
         IO.File.WriteAllText(Path.Combine(folder, "database1.sql"), IO.File.ReadAllText(Path.Combine(Application.StartupPath, "database1.sql")).Replace(", 5000,", ", 5100,"))
         Dim valleRia As Process = Scenarios.Mono("""" & Path.Combine(folder, "ValleRia.exe") & """")
-        Dim deadline As Date = Now.AddSeconds(30)
-        Do
-            Try
-                Send(5101, "03noah")
-                Exit Do
-            Catch ex As SocketException When Now < deadline
-                Thread.Sleep(200)
-            End Try
-        Loop
-        Assert.Contains("Win32Shutdown Flags=6", Scenarios.Ended(valleRia))
+        Try
+            Dim deadline As Date = Now.AddSeconds(30)
+            Do
+                Try
+                    Send(5101, "03noah")
+                    Exit Do
+                Catch ex As SocketException When Now < deadline
+                    Thread.Sleep(200)
+                End Try
+            Loop
+            Assert.Contains("Win32Shutdown Flags=6", Scenarios.Ended(valleRia))
+        Finally
+            If Not valleRia.HasExited Then valleRia.Kill()
+            Directory.Delete(folder, True)
+        End Try
     End Sub
 
     <Fact>
