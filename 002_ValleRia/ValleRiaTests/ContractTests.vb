@@ -43,6 +43,8 @@ Public Class ContractTests
         Ui.Logon("dave", "secret")
         Dim splash As ValleRia.frmSplash = Ui.OpenForm(Of ValleRia.frmSplash)()
         Assert.Equal("5 Minutes left!", Ui.Run(Function(f) splash.lblmesg.Text))
+        Thread.Sleep(1500)
+        Assert.Equal(1, Ui.Run(Function(f) Application.OpenForms.OfType(Of ValleRia.frmSplash)().Count()))
         Ui.Run(Sub(f) splash.btnOK.PerformClick())
     End Sub
 

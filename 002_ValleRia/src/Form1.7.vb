@@ -211,7 +211,7 @@ Partial Public Class Form1
 				TimerUploadusedTime.Enabled = True
 			End If
 
-			If Me.Text <> hhmmssformat Then
+			If Me.Text <> hhmmssformat & " / " & g_username Then
 				Me.Text = hhmmssformat & " / " & g_username
 				Me.lbltime2.Text = hhmmssformat
 
