@@ -16,7 +16,7 @@ Public Class ClsGenTests
         Assert.Equal("1.00", Cost("3", 10, 0))
         Assert.Equal("3.00", Cost("3", 45, 0))
         Assert.Equal("11", Cost("3", 250, 0))
-        Assert.Equal("", Cost("1", 65, 0))
+        Assert.Equal("0", Cost("1", 65, 0))
     End Sub
 
     <Fact>

@@ -25,9 +25,20 @@ Public Class PayAfterUseTests
         Cafe.Serve()
         Ui.Logon("usage")
         Assert.False(Ui.Run(Function(f) f.Panel2.Visible))
-        Assert.True(Ui.WaitFor(Function(f) f.btnadvert.Text = "0.0 MB"))
-        Ui.LogOff()
-        Assert.Matches("^Last usage 00:00 0\d / 0\.0 MB$", Ui.Feedback())
+        Cafe.Download(1500000)
+        Assert.True(Ui.WaitFor(Function(f) f.btnadvert.Text = "1.5 MB"))
+        ' The stand-in prints each request it answers.
+        Dim printed As New StringWriter
+        Dim console As TextWriter = System.Console.Out
+        System.Console.SetOut(printed)
+        Try
+            Ui.LogOff()
+            Assert.True(Ui.WaitFor(Function(f) printed.ToString().Contains("07dzin")))
+        Finally
+            System.Console.SetOut(console)
+        End Try
+        Assert.Matches("^Last usage 00:00 \d\d / 1\.5 MB$", Ui.Feedback())
+        Assert.Matches("(?m)^" & SystemInformation.ComputerName & ",usage,\d+,15\d{5},.*07dzin", printed.ToString())
     End Sub
 
     <Fact>

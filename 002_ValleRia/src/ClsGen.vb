@@ -3,7 +3,7 @@ Imports System.Management
 Public Class ClsGen
 
     ''' <summary>
-    ''' Returns a String, so numeric results are converted implicitly. Option "1" returns "", and
+    ''' Returns a String, so numeric results are converted implicitly. Option "1" returns 0, and
     ''' any other option returns Nothing.
     ''' </summary>
     Public Function getOptionCost(ByVal str_Pricingoption As String, ByVal dbl_time As Double, ByVal dbl_firstMin As Double, ByVal dbl_firstCost As Double, ByVal dbl_fixedratecost As Double, ByVal dbl_fixedratemin As Double, ByVal dbldiscountSec As Double, ByVal r1A As Double, ByVal r1B As Double, ByVal r2A As Double, ByVal r2B As Double, ByVal r3A As Double, ByVal r3B As Double, ByVal r4A As Double, ByVal r4B As Double, ByVal r5A As Double, ByVal r5B As Double, ByVal r6A As Double, ByVal r6B As Double, ByVal optBFixedCost As Double, ByVal optBfixedMin As Double, ByVal optBDiscountSeconds As Double) As String
@@ -66,7 +66,7 @@ Public Class ClsGen
             End If
 
         ElseIf str_Pricingoption = "1" Then
-            Return ("")
+            Return (0)
 
         End If
 

@@ -123,6 +123,7 @@ Partial Public Class Form1
                 Dgetmsg = Trim(txtTop.Text) & "," & SystemInformation.ComputerName & "," & tmr_getcost & "," & dbl_Newbytes & "," & int_BWpages & "," & int_Colourpages & "," & dbl_Cost & "," & dbl_Calculatedbandwithcost & ","
 
                 dbl_Amntwrittentoserver = dbl_Cost + dbl_Calculatedbandwithcost
+                dbl_MBwrittentoserver = dbl_Newbytes
 
                 Dgetmsg = Dgetmsg + "06dzin"
                 myWriter.Write(Dgetmsg)
@@ -530,6 +531,7 @@ Partial Public Class Form1
                 msg = SystemInformation.ComputerName & "," & Trim(txtTop.Text) & "," & newtime & "," & dbl_Newbytes & "," & int_BWpages & "," & int_Colourpages & "," & dbl_optionCost & "," & dbl_BandwithCost & ","
             End If
             dbl_Amntwrittentoserver = dbl_optionCost + dbl_BandwithCost
+            dbl_MBwrittentoserver = dbl_Newbytes
             msg = msg & "07dzin"
             myWriter.Write(msg)
             myWriter.Close()
