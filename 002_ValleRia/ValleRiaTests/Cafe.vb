@@ -1,6 +1,6 @@
 ''' <summary>
 ''' What answers on the settings' port: the cafe server stand-in with the accounts of accounts.txt,
-''' or a listener of the tests' own that gives every request the same reply.
+''' or a listener of the tests' own that gives every request the same reply, at once or after a wait.
 ''' </summary>
 Module Cafe
 
@@ -15,7 +15,7 @@ Module Cafe
         Return server
     End Function
 
-    Public Sub Reply(ByVal answer As String)
+    Public Sub Reply(ByVal answer As String, Optional ByVal afterSeconds As Integer = 0)
         Quiet()
         own = New TcpListener(IPAddress.Any, ValleRia.Module1.int_potNo)
         own.Start()
@@ -26,12 +26,14 @@ Module Cafe
                                                 Using client As TcpClient = listener.AcceptTcpClient()
                                                     Dim reader As New BinaryReader(client.GetStream())
                                                     reader.ReadString()
+                                                    Thread.Sleep(afterSeconds * 1000)
                                                     Dim writer As New BinaryWriter(client.GetStream())
                                                     writer.Write(answer)
                                                 End Using
                                             Loop
                                         Catch ex As SocketException
                                         Catch ex As ObjectDisposedException
+                                        Catch ex As IOException
                                         End Try
                                     End Sub)
         answering.IsBackground = True

@@ -80,6 +80,9 @@ Public Class ContractTests
 
     <Fact>
     Public Sub ChangeContractPasswordAtTheServer()
+        Cafe.Quiet()
+        Assert.Equal("Can't connect to server!", ChangePassword("alice", "secret", "fresh", "fresh"))
+        Assert.True(Ui.Run(Function(f) f.GroupBox1.Visible))
         Cafe.Serve()
         Assert.Equal("Username does not exist!", ChangePassword("nobody", "secret", "fresh", "fresh"))
         Assert.Equal("Wrong old password!", ChangePassword("alice", "wrong", "fresh", "fresh"))
@@ -102,6 +105,17 @@ Public Class ContractTests
         Assert.Contains("On this PC you have installed ValleRia Postpaid.", Ui.Answer("OK"))
         Cafe.Reply("4,")
         Assert.Equal("System error!", ChangePassword("alice", "secret", "fresh", "fresh"))
+    End Sub
+
+    <Fact>
+    Public Sub ALogonThatTheServerDoesNotAnswerEndsAfterTwelveSeconds()
+        Cafe.Reply("NO,", 20)
+        For Each logon As Action In New Action() {Sub() Ui.Logon("guest"), Sub() Ui.Logon("alice", "secret")}
+            Dim asked As Date = Now
+            logon()
+            Assert.InRange((Now - asked).TotalSeconds, 11, 16)
+            Assert.True(Ui.Run(Function(f) f.Panel1.Visible))
+        Next
     End Sub
 
 End Class

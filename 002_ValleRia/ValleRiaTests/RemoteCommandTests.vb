@@ -1,8 +1,9 @@
 Public Class RemoteCommandTests
     Inherits FormTest
 
-    Private Shared Sub Send(ByVal port As Integer, ByVal command As String)
-        Using client As New TcpClient("localhost", port)
+    Private Shared Sub Send(ByVal port As Integer, ByVal command As String, Optional ByVal from As String = "127.0.0.1")
+        Using client As New TcpClient(New IPEndPoint(IPAddress.Parse(from), 0))
+            client.Connect("localhost", port)
             Dim writer As New BinaryWriter(client.GetStream())
             writer.Write(command)
         End Using
@@ -39,6 +40,11 @@ Public Class RemoteCommandTests
 
     <Fact>
     Public Sub TheServersPasswordCommandSetsTheOverridePassword()
+        ' The settings name localhost as the server, so a PC at 127.5.0.1 is not obeyed.
+        Send(ValleRia.Module1.int_potNo + 1, "stranger04noah", "127.5.0.1")
+        Thread.Sleep(3000)
+        Ui.Logon("ADMIN", "stranger")
+        Assert.Equal("Wrong password!", Ui.Feedback())
         Send(ValleRia.Module1.int_potNo + 1, "fresh04noah")
         Thread.Sleep(3000)
         Ui.Logon("ADMIN", "fresh")

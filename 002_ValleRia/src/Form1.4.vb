@@ -68,9 +68,7 @@ Partial Public Class Form1
             'if bandwidth is restricted and there is no remaining capacity then close the current window if it is a browser window
             If newMB <= 0 And int_limitbandwidth = 1 Then
                 Try
-                    ' A title shorter than the suffix throws here, and the Catch below then skips
-                    ' every later suffix check in this block for this tick.
-                    If (Text1.Text.Substring(Text1.Text.Length - 5) = "Opera") Then
+                    If (Text1.Text.EndsWith("Opera")) Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -79,7 +77,7 @@ Partial Public Class Form1
                         CCloseall()
                     End If
 
-                    If Text1.Text.Substring(Text1.Text.Length - 8) = "Complete" Then
+                    If Text1.Text.EndsWith("Complete") Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -88,7 +86,7 @@ Partial Public Class Form1
                         CCloseall()
                     End If
 
-                    If Text1.Text.Substring(Text1.Text.Length - 9) = "Completed" Then
+                    If Text1.Text.EndsWith("Completed") Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -97,7 +95,7 @@ Partial Public Class Form1
                         CCloseall()
                     End If
 
-                    If Text1.Text.Substring(Text1.Text.Length - 9) = "Downloads" Then
+                    If Text1.Text.EndsWith("Downloads") Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -106,7 +104,7 @@ Partial Public Class Form1
                         CCloseall()
                     End If
 
-                    If Text1.Text.Substring(Text1.Text.Length - 13) = "File Download" Then
+                    If Text1.Text.EndsWith("File Download") Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -115,7 +113,7 @@ Partial Public Class Form1
                         CCloseall()
                     End If
 
-                    If Text1.Text.Substring(Text1.TextLength - 15) = "Mozilla Firefox" Then
+                    If Text1.Text.EndsWith("Mozilla Firefox") Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -123,7 +121,7 @@ Partial Public Class Form1
                         End If
                         CCloseall()
                     End If
-                    If Text1.Text.Substring(Text1.Text.Length - 13) = "Google Chrome" Then
+                    If Text1.Text.EndsWith("Google Chrome") Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -131,7 +129,7 @@ Partial Public Class Form1
                         End If
                         CCloseall()
                     End If
-                    If Text1.Text.Substring(Text1.Text.Length - 16) = "provided by Dell" Then
+                    If Text1.Text.EndsWith("provided by Dell") Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -140,7 +138,7 @@ Partial Public Class Form1
                         CCloseall()
                     End If
 
-                    If Text1.Text.Substring(Text1.Text.Length - 27) = "Microsoft Internet Explorer" Then
+                    If Text1.Text.EndsWith("Microsoft Internet Explorer") Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -148,7 +146,7 @@ Partial Public Class Form1
                         End If
                         CCloseall()
                     End If
-                    If Text1.Text.Substring(Text1.Text.Length - 25) = "Windows Internet Explorer" Then
+                    If Text1.Text.EndsWith("Windows Internet Explorer") Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -211,7 +209,7 @@ Partial Public Class Form1
             If newMB <= 0 And UCase(strmode) = UCase("Contractor") Then
                 Try
 
-                    If (Text1.Text.Substring(Text1.Text.Length - 17) = "Internet Explorer") Then
+                    If (Text1.Text.EndsWith("Internet Explorer")) Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -219,7 +217,7 @@ Partial Public Class Form1
                         End If
                         CCloseall()
                     End If
-                    If (Text1.Text.Substring(Text1.Text.Length - 15) = "Mozilla Firefox") Then
+                    If (Text1.Text.EndsWith("Mozilla Firefox")) Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -227,7 +225,7 @@ Partial Public Class Form1
                         End If
                         CCloseall()
                     End If
-                    If (Text1.Text.Substring(Text1.Text.Length - 5) = "Opera") Then
+                    If (Text1.Text.EndsWith("Opera")) Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -235,7 +233,7 @@ Partial Public Class Form1
                         End If
                         CCloseall()
                     End If
-                    If (Text1.Text.Substring(Text1.Text.Length - 13) = "Google Chrome") Then
+                    If (Text1.Text.EndsWith("Google Chrome")) Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -243,7 +241,7 @@ Partial Public Class Form1
                         End If
                         CCloseall()
                     End If
-                    If (Text1.Text.Substring(Text1.Text.Length - 9) = "Completed") Then
+                    If (Text1.Text.EndsWith("Completed")) Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -251,7 +249,7 @@ Partial Public Class Form1
                         End If
                         CCloseall()
                     End If
-                    If (Text1.Text.Substring(Text1.Text.Length - 13) = "File Download") Then
+                    If (Text1.Text.EndsWith("File Download")) Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -260,7 +258,7 @@ Partial Public Class Form1
                         CCloseall()
                     End If
 
-                    If (Text1.Text.Substring(Text1.Text.Length - 9) = "Downloads") Then
+                    If (Text1.Text.EndsWith("Downloads")) Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -268,7 +266,7 @@ Partial Public Class Form1
                         End If
                         CCloseall()
                     End If
-                    If (Text1.Text.Substring(Text1.Text.Length - 8) = "Complete") Then
+                    If (Text1.Text.EndsWith("Complete")) Then
                         If bl_bandwidthsplash = False Then
                             Dim newform1 As frmsplashbandwidth
                             newform1 = New frmsplashbandwidth
@@ -348,7 +346,7 @@ Partial Public Class Form1
                                 ret = PostMessage(Dummy, &H10, 0, 0)
                                 GoTo nexti
                             End If
-                            If UCase(ss.Substring(0, 6)) = UCase("EVLATRA") Then
+                            If UCase(ss.Substring(0, 7)) = UCase("EVLATRA") Then
                                 GoTo nexti
                             End If
 
@@ -521,6 +519,7 @@ nexti:
             End If
 
             m_SubKey.SetValue(ValueName, Value)
+            m_SubKey.Close()
 
             Return True
 

@@ -132,7 +132,7 @@ Partial Public Class Form1
                     intportno = 0
                 Else
                     ' Implicit string-to-Integer conversion. A value that passes IsNumeric but is
-                    ' out of Integer range throws, and the outer Catch ends the save with no
+                    ' out of Integer range throws, and the outer Catch ends the save with a
                     ' message.
                     intportno = txtPortNo.Text
                 End If
@@ -164,6 +164,8 @@ Partial Public Class Form1
 
 
         Catch
+            lblfeedback2.Text = "Saving failed!"
+            TimerDeletefeedback.Enabled = True
         End Try
 
     End Sub
@@ -187,6 +189,7 @@ Partial Public Class Form1
             ' lands in the Catch and shows "Connection failed!".
             cls.updateServerName(Trim(txtServerName.Text))
         Catch
+            TCPc.Close()
             lbltestconnection.ForeColor = Drawing.Color.Red
             lbltestconnection.Text = "Connection failed!"
             TimerDeletefeedback.Enabled = True
@@ -203,8 +206,10 @@ Partial Public Class Form1
         Dim TCPc As New TcpClient
         Try
             TCPc.Connect(str_ipno, int_potNo)
+            TCPc.ReceiveTimeout = 12000
 
         Catch
+            TCPc.Close()
             lblfeedback.Text = "Can't connect to server!"
             TimerDeletefeedback.Enabled = True
             txtTop.Focus()
@@ -229,8 +234,8 @@ Partial Public Class Form1
             BW.Write(strln)
 
             sttime = Now
-            ' Waits up to 12 seconds for a reply. The limit is checked only after ReadString
-            ' returns, because ReadString blocks until a whole string arrives. The ">= 0" test
+            ' Waits up to 12 seconds for a reply. ReadString blocks until a whole string arrives,
+            ' or throws into the Catch once the 12-second receive timeout passes. The ">= 0" test
             ' ends the wait if the clock is set back.
             Do
                 ' Lets the form repaint and handle input between reads, so other handlers can run
@@ -297,8 +302,10 @@ Partial Public Class Form1
         Dim TCPcc As New TcpClient
         Try
             TCPcc.Connect(str_ipno, int_potNo)
+            TCPcc.ReceiveTimeout = 12000
 
         Catch
+            TCPcc.Close()
             lblfeedback.Text = "Can't connect to server!"
             TimerDeletefeedback.Enabled = True
             txtTop.Focus()
@@ -592,8 +599,8 @@ Partial Public Class Form1
                     ' penalty settings.
                     dbl_Calculatedbandwithcost = myclsgen.CalculatebandwithCost(newtime / 6.0E+01, dbl_Newbytes / 1000000, _
                      g_AllowedfreedownloadBlockMin, g_AllowedfreedownloadMB, g_PenaltyChargeforExceeding)
-                    lblbandwithcost.Text = Format(dbl_Calculatedbandwithcost, "R #0.00")
-                    lbltotalcost.Text = Format(dbl_Cost + dbl_Calculatedbandwithcost, "R #0.00")
+                    lblbandwithcost.Text = g_str_currency & " " & Format(dbl_Calculatedbandwithcost, "#0.00")
+                    lbltotalcost.Text = g_str_currency & " " & Format(dbl_Cost + dbl_Calculatedbandwithcost, "#0.00")
                 Else
                     Me.Text = hhmmssformat & " /Password:" & Trim(txtTop.Text)
                     btnadvert.Text = Format((myPacketListenerClass.getttotalBytes + DinheritedMBfromPrevSession) / 1.0E+06, "#0.0") & " MB"

@@ -15,6 +15,7 @@ Partial Public Class Form1
         Dim myTCPclient As New TcpClient
         Try
             myTCPclient.Connect(str_ipno, int_potNo)
+            myTCPclient.ReceiveTimeout = 5000
         Catch
             If "Prepaid" = strmode Then
                 TimerUploadusedTime.Enabled = True
@@ -28,7 +29,7 @@ Partial Public Class Form1
         Dim msg As String
         Dim Dgetmsg As String
         'Prepaidcode
-        Dim dte_start As Date
+        Dim dte_start As Date = Now
         'End prepaidcode
         Dim myWriter As BinaryWriter
         Try
@@ -36,6 +37,7 @@ Partial Public Class Form1
             myWriter = New BinaryWriter(myStream)
             'Send another message back to the server window.
             'ending message with dzin tells the server that teh whole message has been sent
+            Dgetmsg = Trim(txtTop.Text) & "," & SystemInformation.ComputerName & "," & newtime & ","
             Dgetmsg = Dgetmsg + "02dzin"
             myWriter.Write(Dgetmsg)
             Do
@@ -78,10 +80,10 @@ Partial Public Class Form1
                 Else
                     TimerUploadusedTime.Enabled = False
                 End If
-                myReader.Close()
                 myWriter.Close()
                 myStream.Close()
                 myTCPclient.Close()
+                myReader.Close()
             Catch
             End Try
         End Try
@@ -96,6 +98,7 @@ Partial Public Class Form1
 
             Try
                 myTCPclient.Connect(str_ipno, int_potNo)
+                myTCPclient.ReceiveTimeout = 5000
             Catch
                 If "Debtor" = strmode Then
                     TimerUploadusedTime.Enabled = True
@@ -110,7 +113,7 @@ Partial Public Class Form1
             Dim msg As String
             Dim Dgetmsg As String
             'Prepaidcode
-            Dim dte_start As Date
+            Dim dte_start As Date = Now
             'End prepaidcode
             Dim myWriter As BinaryWriter
             Try
@@ -162,10 +165,10 @@ Partial Public Class Form1
                     Else
                         TimerUploadusedTime.Enabled = False
                     End If
-                    myReader.Close()
                     myWriter.Close()
                     myStream.Close()
                     myTCPclient.Close()
+                    myReader.Close()
                 Catch
                 End Try
 
@@ -180,6 +183,7 @@ Partial Public Class Form1
         Dim myTCPclient As New TcpClient
         Try
             myTCPclient.Connect(str_ipno, int_potNo)
+            myTCPclient.ReceiveTimeout = 5000
         Catch
             If "Contractor" = strmode Then
                 TimerUploadusedTime.Enabled = True
@@ -193,7 +197,7 @@ Partial Public Class Form1
         Dim msg As String
         Dim Dgetmsg As String
         'Prepaidcode
-        Dim dte_start As Date
+        Dim dte_start As Date = Now
         'End prepaidcode
         Dim myWriter As BinaryWriter
         Try
@@ -256,10 +260,10 @@ Partial Public Class Form1
                 Else
                     TimerUploadusedTime.Enabled = False
                 End If
-                myReader.Close()
                 myWriter.Close()
                 myStream.Close()
                 myTCPclient.Close()
+                myReader.Close()
             Catch
             End Try
         End Try
@@ -559,6 +563,7 @@ Partial Public Class Form1
         Dim myTCPclient As New TcpClient
         Try
             myTCPclient.Connect(str_ipno, int_potNo)
+            myTCPclient.Close()
             lblfeedback.Text = "Can't unblock if server is running!"
             TimerDeletefeedback.Enabled = True
         Catch

@@ -12,7 +12,9 @@ Partial Public Class Form1
 
 		Try
 			cli.Connect(str_ipno, int_potNo)
+			cli.ReceiveTimeout = 12000
 		Catch
+			cli.Close()
 			lblfeedback.Text = "Can't connect to server!"
 			TimerDeletefeedback.Enabled = True
 			txtTop.Focus()
@@ -346,10 +348,11 @@ Partial Public Class Form1
 
 		Try
 			cli.Connect(str_ipno, int_potNo)
+			cli.ReceiveTimeout = 12000
 		Catch
 			lblFeedbackB.Text = "Can't connect to server!"
 			TimerDeletefeedback.Enabled = True
-			Return True
+			Return False
 		End Try
 
 		Dim netst As System.Net.Sockets.NetworkStream
@@ -550,7 +553,7 @@ Partial Public Class Form1
 						Dim intlen As Integer
 						intlen = ptr_str_buff.Length
 						ptr_str_Message = ptr_str_buff.Substring(intlen - 4)
-						If ptr_str_Message = "noah" Then
+						If ptr_str_Message = "noah" And Array.IndexOf(Net.Dns.GetHostAddresses(str_ipno), CType(socket.RemoteEndPoint, Net.IPEndPoint).Address) >= 0 Then
 							bl_checkIT = True
 						Else
 							bl_checkIT = False
@@ -583,7 +586,7 @@ Partial Public Class Form1
 						Exit Do
 					End If
 				Loop
-				SyncLock (p_thrd)
+				SyncLock Me
 					ActiveThreads -= 1
 				End SyncLock
 
@@ -624,7 +627,7 @@ Partial Public Class Form1
 
 		p_thrd.Start()
 
-		SyncLock p_thrd
+		SyncLock Me
 			ActiveThreads += 1
 		End SyncLock
 
