@@ -50,9 +50,10 @@ namespace Dorrarix
                  new ClassLibrary1.RawSocket.PacketArrivedEventHandler(
                  this.DataArrival);
             }
-            catch
+            catch (Exception ex)
             {
-
+                // Without its socket the monitor counts nothing, so the reason is not kept quiet.
+                Console.Error.WriteLine("Dorrarix: no traffic is counted: " + ex.Message);
             }
         }
 
