@@ -157,6 +157,9 @@ Partial Public Class Form1
         End Try
     End Sub
     Public Sub setBackgoundimage(ByVal bl_choice As Boolean)
+        Dim img_old As Image = Me.BackgroundImage
+        Me.BackgroundImage = Nothing
+        If img_old IsNot Nothing Then img_old.Dispose()
         If bl_choice Then
             On Error Resume Next
             Me.BackgroundImage = Global.System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath + "\Image.bmp")
