@@ -32,7 +32,7 @@ namespace DorrarixTests
                     }
                 }
                 Thread.Sleep(500);
-                return monitor.getttotalBytes();
+                return monitor.getTotalBytes();
             }
             finally
             {

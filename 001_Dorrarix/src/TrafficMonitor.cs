@@ -10,8 +10,8 @@ namespace Dorrarix
 
         private ClassLibrary1.RawSocket myRawSock;
 
-        private double ttotal;
-        private double ttotal2;
+        private double totalBytes;
+        private double totalMessageBytes;
 
         private string IPString = "10.10.10.10";
 
@@ -19,14 +19,14 @@ namespace Dorrarix
 
         public TrafficMonitor()
         {
-            // Load creates the socket and subscribes DataArrival, so it must run before Run.
-            MMainForm_Load();
-            RRUNN();
+            // openconnection creates the socket and subscribes DataArrival, so it must run before Run.
+            openconnection();
+            Run();
         }
 
         #region Core
 
-        public void MMainForm_Load()
+        public void openconnection()
         {
             try
             {
@@ -82,15 +82,15 @@ namespace Dorrarix
                 if (e.DestinationAddress == IPString && string.Compare(IPStringCutter(e.OriginationAddress), IPStringCutter(IPString)) != 0)
                 {
 
-                    ttotal = ttotal + e.PacketLength;
-                    ttotal2 = ttotal2 + e.MessageLength;
+                    totalBytes = totalBytes + e.PacketLength;
+                    totalMessageBytes = totalMessageBytes + e.MessageLength;
                 }
             }
             catch { }
 
         }
 
-        public void RRUNN()
+        public void Run()
         {
             try{
                 myRawSock.KeepRunning = true;
@@ -100,13 +100,13 @@ namespace Dorrarix
             }catch{}
         }
 
-        public string IPStringCutter(string ddd)
+        public string IPStringCutter(string ip)
         {
             try
             {
-                ddd = ddd.Remove(ddd.LastIndexOf("."), ddd.Length - ddd.LastIndexOf("."));
-                ddd = ddd.Remove(ddd.LastIndexOf("."), ddd.Length - ddd.LastIndexOf("."));
-                return ddd;
+                ip = ip.Remove(ip.LastIndexOf("."), ip.Length - ip.LastIndexOf("."));
+                ip = ip.Remove(ip.LastIndexOf("."), ip.Length - ip.LastIndexOf("."));
+                return ip;
             }
             catch {
                 return "";
@@ -115,15 +115,15 @@ namespace Dorrarix
 
         #endregion
 
-        public double getttotalBytes()
+        public double getTotalBytes()
         {
-            return ttotal;
+            return totalBytes;
         }
 
         public void resetTotalbytes()
         {
             // Only the packet-length total is cleared.
-            ttotal = 0;
+            totalBytes = 0;
         }
 
     }

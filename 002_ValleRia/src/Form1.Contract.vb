@@ -173,9 +173,9 @@ Partial Public Class Form1
 			g_newtime = newtime
 
 			If int_limitbandwidth = 1 Then
-				newMB = DsessionMBUpdate - myPacketListenerClass.getttotalBytes
+				newMB = DsessionMBUpdate - myPacketListenerClass.getTotalBytes
 			ElseIf int_limitbandwidth = 0 Then
-				newMB = myPacketListenerClass.getttotalBytes
+				newMB = myPacketListenerClass.getTotalBytes
 			End If
 
 			If newMB < 0 Then

@@ -150,8 +150,8 @@ Partial Public Class Form1
             Panel3.Visible = False
             myPacketListenerClass.resetTotalbytes()
             myPacketListenerClass.shutdownconnection()
-            myPacketListenerClass.MMainForm_Load()
-            myPacketListenerClass.RRUNN()
+            myPacketListenerClass.openconnection()
+            myPacketListenerClass.Run()
             bl_warnaboutMB = True
         Catch
         End Try
@@ -259,7 +259,7 @@ Partial Public Class Form1
             Dlastnewtime = DsessiontimeUpdate
             TimerForDisplay.Enabled = True
             dbl_Cost = myclsgen.getOptionCost(str_Pricestructuretype, newtime / 60, dbl_firstMin, dbl_firstCost, dbl_fixedratecost, dbl_fixedratemin, dbldiscountSec, gdbl_r1A, gdbl_r1B, gdbl_r2A, gdbl_r2B, gdbl_r3A, gdbl_r3B, gdbl_r4A, gdbl_r4B, gdbl_r5A, gdbl_r5B, gdbl_r6A, gdbl_r6B, g_optBFixedCost, g_optBfixedMin, g_optBDiscountSeconds)
-            dbl_MB = myPacketListenerClass.getttotalBytes + DinheritedMBfromPrevSession
+            dbl_MB = myPacketListenerClass.getTotalBytes + DinheritedMBfromPrevSession
             DebtorUploadusedtimeRoutine()
         Catch
         End Try
@@ -615,8 +615,8 @@ Partial Public Class Form1
             End If
 
             If INT_Colorcount > 2 And INT_Colorcount < 4 Then
-                If myPacketListenerClass.getttotalBytes > 1000000 Then
-                    txtPCNAME.Text = " " & "(" & Format(myPacketListenerClass.getttotalBytes / 1000000, "#0.0") & "MB)" & " " & SystemInformation.ComputerName
+                If myPacketListenerClass.getTotalBytes > 1000000 Then
+                    txtPCNAME.Text = " " & "(" & Format(myPacketListenerClass.getTotalBytes / 1000000, "#0.0") & "MB)" & " " & SystemInformation.ComputerName
                 Else
                     txtPCNAME.Text = SystemInformation.ComputerName
                 End If

@@ -347,7 +347,7 @@ Partial Public Class Form1
                         tempstr = tempstr.Substring(tempstr.IndexOf(",") + 1)
                         DsessiontimeUpdate = tempstr.Substring(0, tempstr.IndexOf(","))
                         tempstr = tempstr.Substring(tempstr.IndexOf(",") + 1)
-                        ' This value is added to getttotalBytes below, so it is in the same unit
+                        ' This value is added to getTotalBytes below, so it is in the same unit
                         ' as that byte count.
                         DinheritedMBfromPrevSession = tempstr.Substring(0, tempstr.IndexOf(","))
                         tempstr = tempstr.Substring(tempstr.IndexOf(",") + 1)
@@ -552,7 +552,7 @@ Partial Public Class Form1
             newtime = DsessiontimeUpdate + DateDiff("s", sstarttime, Now)
             ' Byte count of this session plus the carried-over amount. It is divided by 1,000,000
             ' for display, so 2,500,000 shows as "2.5 MB".
-            dbl_Newbytes = myPacketListenerClass.getttotalBytes + DinheritedMBfromPrevSession
+            dbl_Newbytes = myPacketListenerClass.getTotalBytes + DinheritedMBfromPrevSession
             hhours = Fix(newtime / 3.6E+03) 'hours
             mminutes = Fix((newtime - (hhours * 3.6E+03)) / 6.0E+01) 'minutes
             sseconds = newtime - (hhours * 3.6E+03) - (mminutes * 6.0E+01) 'seconds
@@ -603,7 +603,7 @@ Partial Public Class Form1
                     lbltotalcost.Text = g_str_currency & " " & Format(dbl_Cost + dbl_Calculatedbandwithcost, "#0.00")
                 Else
                     Me.Text = hhmmssformat & " /Password:" & Trim(txtTop.Text)
-                    btnadvert.Text = Format((myPacketListenerClass.getttotalBytes + DinheritedMBfromPrevSession) / 1.0E+06, "#0.0") & " MB"
+                    btnadvert.Text = Format((myPacketListenerClass.getTotalBytes + DinheritedMBfromPrevSession) / 1.0E+06, "#0.0") & " MB"
 
                 End If
             End If

@@ -388,8 +388,8 @@ Partial Public Class Form1
                     DebtorUploadusedtimeRoutine()
                     If myminutecounter > 6 Then
                         myPacketListenerClass.shutdownconnection()
-                        myPacketListenerClass.MMainForm_Load()
-                        myPacketListenerClass.RRUNN()
+                        myPacketListenerClass.openconnection()
+                        myPacketListenerClass.Run()
                         myminutecounter = 0
                     End If
                 Catch
@@ -404,8 +404,8 @@ Partial Public Class Form1
                     'every 7 minutes
                     If myminutecounter > 6 Then
                         myPacketListenerClass.shutdownconnection()
-                        myPacketListenerClass.MMainForm_Load()
-                        myPacketListenerClass.RRUNN()
+                        myPacketListenerClass.openconnection()
+                        myPacketListenerClass.Run()
                         myminutecounter = 0
 
 
