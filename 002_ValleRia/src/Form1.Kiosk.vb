@@ -25,37 +25,37 @@ Partial Public Class Form1
             ' Only the first matching title in this ElseIf chain acts, so at most one window is
             ' closed per call.
             If Text1.Text = "Windows Task Manager" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Task Manager" And bl_tempauthorisation = False Then
                 CloseTaskmanager()
             ElseIf Text1.Text = "Cortana" And strmode = "Coverscreen" Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Close Program" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Control Panel" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Date/Time Properties" Or Text1.Text = "Date and Time Properties" Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Registry Editor" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "My Network Places" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Workgroup" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Internet Properties" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Display Properties" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "ValleRia" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Network and Sharing Center" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Computer Management" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "ValleRia Deluxe" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "System Properties" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             End If
 
             'if bandwidth is restricted and the remaining data is running low then show the data remaining window
@@ -74,7 +74,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
 
                     If Text1.Text.EndsWith("Complete") Then
@@ -83,7 +83,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
 
                     If Text1.Text.EndsWith("Completed") Then
@@ -92,7 +92,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
 
                     If Text1.Text.EndsWith("Downloads") Then
@@ -101,7 +101,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
 
                     If Text1.Text.EndsWith("File Download") Then
@@ -110,7 +110,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
 
                     If Text1.Text.EndsWith("Mozilla Firefox") Then
@@ -119,7 +119,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
                     If Text1.Text.EndsWith("Google Chrome") Then
                         If bl_bandwidthsplash = False Then
@@ -127,7 +127,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
                     If Text1.Text.EndsWith("provided by Dell") Then
                         If bl_bandwidthsplash = False Then
@@ -135,7 +135,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
 
                     If Text1.Text.EndsWith("Microsoft Internet Explorer") Then
@@ -144,7 +144,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
                     If Text1.Text.EndsWith("Windows Internet Explorer") Then
                         If bl_bandwidthsplash = False Then
@@ -152,7 +152,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
                 Catch
                 End Try
@@ -180,29 +180,29 @@ Partial Public Class Form1
             Text1.Text = Title
 
             If Text1.Text = "Windows Task Manager" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Close Program" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Control Panel" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Date/Time Properties" Or Text1.Text = "Date and Time Properties" Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Registry Editor" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "My Network Places" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Workgroup" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Internet Properties" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "Display Properties" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "ValleRia" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "ValleRia Deluxe" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             ElseIf Text1.Text = "System Properties" And bl_tempauthorisation = False Then
-                CCloseall()
+                CloseForegroundWindow()
             End If
 
             'if there is no remaining capacity then close the current window if it is a browser window
@@ -215,7 +215,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
                     If (Text1.Text.EndsWith("Mozilla Firefox")) Then
                         If bl_bandwidthsplash = False Then
@@ -223,7 +223,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
                     If (Text1.Text.EndsWith("Opera")) Then
                         If bl_bandwidthsplash = False Then
@@ -231,7 +231,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
                     If (Text1.Text.EndsWith("Google Chrome")) Then
                         If bl_bandwidthsplash = False Then
@@ -239,7 +239,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
                     If (Text1.Text.EndsWith("Completed")) Then
                         If bl_bandwidthsplash = False Then
@@ -247,7 +247,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
                     If (Text1.Text.EndsWith("File Download")) Then
                         If bl_bandwidthsplash = False Then
@@ -255,7 +255,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
 
                     If (Text1.Text.EndsWith("Downloads")) Then
@@ -264,7 +264,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
                     If (Text1.Text.EndsWith("Complete")) Then
                         If bl_bandwidthsplash = False Then
@@ -272,7 +272,7 @@ Partial Public Class Form1
                             newform1 = New frmsplashbandwidth
                             newform1.Show()
                         End If
-                        CCloseall()
+                        CloseForegroundWindow()
                     End If
                 Catch
                 End Try
@@ -282,7 +282,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Public Sub CCloseall()
+    Public Sub CloseForegroundWindow()
         Dim Dummy As Integer
 
         Try
@@ -311,7 +311,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Public Sub CCloseallOpenWindows()
+    Public Sub CloseallOpenWindows()
         Dim Dummy As Integer
         Dim i As Integer
         Dim ret As Integer
@@ -371,14 +371,14 @@ nexti:
             If int_Repeatcounter > 0 And int_RecursionCounter < 6 Then
                 int_RecursionCounter = 1 + int_RecursionCounter
                 refillList1()
-                CCloseallOpenWindows()
+                CloseallOpenWindows()
 
             End If
         Catch
         End Try
     End Sub
 
-    Public Sub CCloseallOpenWindowsB()
+    Public Sub CloseallOpenWindowsB()
         Dim Dummy As Integer
         Dim i As Integer
         Dim ret As Integer
@@ -417,7 +417,7 @@ nexti:
             If int_Repeatcounter > 0 And int_RecursionCounter < 6 Then
                 int_RecursionCounter = 1 + int_RecursionCounter
                 refillList1()
-                CCloseallOpenWindowsB()
+                CloseallOpenWindowsB()
 
             End If
         Catch
@@ -442,7 +442,7 @@ nexti:
 
 
                 Title = GetWindowTitle(i)
-                ' Counts consecutive identical titles; CCloseallOpenWindows uses the count to
+                ' Counts consecutive identical titles; CloseallOpenWindows uses the count to
                 ' decide whether to repeat.
                 If Title = PrevTitle Then
                     int_Repeatcounter = 1 + int_Repeatcounter

@@ -585,11 +585,11 @@ Partial Public Class Form1
             int_Repeatcounter = 0
 
             refillList1()
-            CCloseallOpenWindows()
+            CloseallOpenWindows()
             int_RecursionCounter = 0
             int_Repeatcounter = 0
             refillList1()
-            CCloseallOpenWindowsB()
+            CloseallOpenWindowsB()
         End If
     End Function
 
