@@ -169,7 +169,7 @@ Partial Public Class Form1
 		Try
 			System.Windows.Forms.Application.DoEvents()
 
-			newtime = DsessiontimeUpdate - DateDiff("s", sstarttime, Now)
+			newtime = DsessiontimeUpdate - DateDiff("s", starttime, Now)
 			g_newtime = newtime
 
 			If int_limitbandwidth = 1 Then
@@ -182,10 +182,10 @@ Partial Public Class Form1
 				newMB = 0
 			End If
 
-			hhours = Fix(newtime / 3600)
-			mminutes = Fix((newtime - (hhours * 3600)) / 60)
-			sseconds = (newtime - (hhours * 3600)) - (mminutes * 60)
-			hhmmssformat = Format(hhours, "00") & ":" & Format(mminutes, "00") & " " & Format(sseconds, "00")
+			hours = Fix(newtime / 3600)
+			minutes = Fix((newtime - (hours * 3600)) / 60)
+			seconds = (newtime - (hours * 3600)) - (minutes * 60)
+			hhmmssformat = Format(hours, "00") & ":" & Format(minutes, "00") & " " & Format(seconds, "00")
 
 			If bl_logoff = True Then
 				LogoffContract()
@@ -209,7 +209,7 @@ Partial Public Class Form1
 			End If
 
 			'Upload usedtime once 10 seconds into the session
-			If DateDiff("s", sstarttime, Now) = 10 Then
+			If DateDiff("s", starttime, Now) = 10 Then
 				TimerUploadusedTime.Enabled = True
 			End If
 

@@ -459,13 +459,13 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Called on each display tick in Prepaid mode. newtime is the remaining seconds: the seconds
-    ''' granted at login minus the seconds elapsed since sstarttime.
+    ''' granted at login minus the seconds elapsed since starttime.
     ''' </summary>
     Public Sub prepaidDisplayRoutine()
 
         Try
             System.Windows.Forms.Application.DoEvents()
-            newtime = DsessiontimeUpdate - DateDiff("s", sstarttime, Now)
+            newtime = DsessiontimeUpdate - DateDiff("s", starttime, Now)
 
             ' A logoff request ends the session before the countdown is checked.
             If bl_logoff = True Then
@@ -481,17 +481,17 @@ Partial Public Class Form1
             End If
 
             ' Uploads start only on a tick that falls exactly on elapsed second 10.
-            If DateDiff("s", sstarttime, Now) = 10.0E+00 Then
+            If DateDiff("s", starttime, Now) = 10.0E+00 Then
                 TimerUploadusedTime.Enabled = True
             End If
 
             ' Splits seconds into "hh:mm ss". Example: 3720 gives 1 h, (3720-3600)/60 = 2 min, 0
             ' s, shown as "01:02 00".
-            hhours = Fix(newtime / 3.6E+03) 'hours
-            mminutes = Fix((newtime - (hhours * 3.6E+03)) / 6.0E+01) 'minutes
-            sseconds = newtime - (hhours * 3.6E+03) - (mminutes * 6.0E+01) 'seconds
+            hours = Fix(newtime / 3.6E+03) 'hours
+            minutes = Fix((newtime - (hours * 3.6E+03)) / 6.0E+01) 'minutes
+            seconds = newtime - (hours * 3.6E+03) - (minutes * 6.0E+01) 'seconds
 
-            hhmmssformat = Format(hhours, "00") & ":" & Format(mminutes, "00") & " " & Format(sseconds, "00")
+            hhmmssformat = Format(hours, "00") & ":" & Format(minutes, "00") & " " & Format(seconds, "00")
 
             ' The title is rewritten, and the warnings checked, only when the shown time changes.
             If Me.Text <> hhmmssformat Then
@@ -543,20 +543,20 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Called on each display tick in Debtor mode. newtime counts up: the seconds carried from the
-    ''' server plus the seconds since sstarttime.
+    ''' server plus the seconds since starttime.
     ''' </summary>
     Public Sub debtorDisplayRoutine()
 
         Try
             System.Windows.Forms.Application.DoEvents()
-            newtime = DsessiontimeUpdate + DateDiff("s", sstarttime, Now)
+            newtime = DsessiontimeUpdate + DateDiff("s", starttime, Now)
             ' Byte count of this session plus the carried-over amount. It is divided by 1,000,000
             ' for display, so 2,500,000 shows as "2.5 MB".
             dbl_Newbytes = myPacketListenerClass.getTotalBytes + DinheritedMBfromPrevSession
-            hhours = Fix(newtime / 3.6E+03) 'hours
-            mminutes = Fix((newtime - (hhours * 3.6E+03)) / 6.0E+01) 'minutes
-            sseconds = newtime - (hhours * 3.6E+03) - (mminutes * 6.0E+01) 'seconds
-            hhmmssformat = Format(hhours, "00") & ":" & Format(mminutes, "00") & " " & Format(sseconds, "00")
+            hours = Fix(newtime / 3.6E+03) 'hours
+            minutes = Fix((newtime - (hours * 3.6E+03)) / 6.0E+01) 'minutes
+            seconds = newtime - (hours * 3.6E+03) - (minutes * 6.0E+01) 'seconds
+            hhmmssformat = Format(hours, "00") & ":" & Format(minutes, "00") & " " & Format(seconds, "00")
 
 
 
@@ -576,7 +576,7 @@ Partial Public Class Form1
 
             End If
 
-            If DateDiff("s", sstarttime, Now) = 10.0E+00 Then
+            If DateDiff("s", starttime, Now) = 10.0E+00 Then
                 TimerUploadusedTime.Enabled = True
             End If
 

@@ -44,11 +44,11 @@ Partial Public Class Form1
     Dim strCost As String
 
     Public newtime As Double
-    Public hhours As Double
-    Public mminutes As Double
-    Public sseconds As Double
+    Public hours As Double
+    Public minutes As Double
+    Public seconds As Double
     Public hhmmssformat As String
-    Public sstarttime As Date
+    Public starttime As Date
     Public Dlastnewtime As Double
 
     Public DTimetosave As Double
