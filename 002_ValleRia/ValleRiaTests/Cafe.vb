@@ -11,13 +11,13 @@ Module Cafe
         Quiet()
         Dim accounts As String = Path.Combine(Application.StartupPath, "served.txt")
         File.WriteAllText(accounts, File.ReadAllText(Path.Combine(Application.StartupPath, "accounts.txt")) & If(thisPcKnown, "pc " & SystemInformation.ComputerName, ""))
-        server = New CafeServer.Server(accounts, ValleRia.Module1.int_potNo)
+        server = New CafeServer.Server(accounts, ValleRia.Module1.int_portNo)
         Return server
     End Function
 
     Public Sub Reply(ByVal answer As String, Optional ByVal afterSeconds As Integer = 0)
         Quiet()
-        own = New TcpListener(IPAddress.Any, ValleRia.Module1.int_potNo)
+        own = New TcpListener(IPAddress.Any, ValleRia.Module1.int_portNo)
         own.Start()
         Dim listener As TcpListener = own
         Dim answering As New Thread(Sub()

@@ -41,11 +41,11 @@ Public Class RemoteCommandTests
     <Fact>
     Public Sub TheServersPasswordCommandSetsTheOverridePassword()
         ' The settings name localhost as the server, so a PC at 127.5.0.1 is not obeyed.
-        Send(ValleRia.Module1.int_potNo + 1, "stranger04noah", "127.5.0.1")
+        Send(ValleRia.Module1.int_portNo + 1, "stranger04noah", "127.5.0.1")
         Thread.Sleep(3000)
         Ui.Logon("ADMIN", "stranger")
         Assert.Equal("Wrong password!", Ui.Feedback())
-        Send(ValleRia.Module1.int_potNo + 1, "fresh04noah")
+        Send(ValleRia.Module1.int_portNo + 1, "fresh04noah")
         Thread.Sleep(3000)
         Ui.Logon("ADMIN", "fresh")
         Assert.True(Ui.Run(Function(f) f.GroupBoxClientAdmin.Visible))

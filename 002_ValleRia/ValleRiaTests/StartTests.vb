@@ -14,7 +14,7 @@ Public Class StartTests
                End Sub)
         Dim run As Object = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run").GetValue("RunValleRia ")
         Assert.Equal(Application.StartupPath & "\Run ValleRia.exe", run)
-        Using client As New TcpClient("localhost", ValleRia.Module1.int_potNo + 1)
+        Using client As New TcpClient("localhost", ValleRia.Module1.int_portNo + 1)
         End Using
     End Sub
 

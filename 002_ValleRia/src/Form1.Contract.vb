@@ -11,7 +11,7 @@ Partial Public Class Form1
 		Dim cli As New System.Net.Sockets.TcpClient()
 
 		Try
-			cli.Connect(str_ipno, int_potNo)
+			cli.Connect(str_ipno, int_portNo)
 			cli.ReceiveTimeout = 12000
 		Catch
 			cli.Close()
@@ -347,7 +347,7 @@ Partial Public Class Form1
 		Dim cli As New System.Net.Sockets.TcpClient()
 
 		Try
-			cli.Connect(str_ipno, int_potNo)
+			cli.Connect(str_ipno, int_portNo)
 			cli.ReceiveTimeout = 12000
 		Catch
 			lblFeedbackB.Text = "Can't connect to server!"

@@ -171,14 +171,14 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Connects to the typed server name but to int_potNo, the port already loaded, not txtPortNo.
+    ''' Connects to the typed server name but to int_portNo, the port already loaded, not txtPortNo.
     ''' An unsaved port is therefore not tested.
     ''' </summary>
     Private Sub btnTestConnection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTestConnection.Click
 
         Dim TCPc As New System.Net.Sockets.TcpClient
         Try
-            TCPc.Connect(Trim(txtServerName.Text), int_potNo)
+            TCPc.Connect(Trim(txtServerName.Text), int_portNo)
             lbltestconnection.ForeColor = Drawing.Color.Green
             lbltestconnection.Text = "Connection succeeded!"
             TimerDeletefeedback.Enabled = True
@@ -205,7 +205,7 @@ Partial Public Class Form1
         bl_StartClient = False
         Dim TCPc As New TcpClient
         Try
-            TCPc.Connect(str_ipno, int_potNo)
+            TCPc.Connect(str_ipno, int_portNo)
             TCPc.ReceiveTimeout = 12000
 
         Catch
@@ -301,7 +301,7 @@ Partial Public Class Form1
         bl_StartClientDebtor = False
         Dim TCPcc As New TcpClient
         Try
-            TCPcc.Connect(str_ipno, int_potNo)
+            TCPcc.Connect(str_ipno, int_portNo)
             TCPcc.ReceiveTimeout = 12000
 
         Catch

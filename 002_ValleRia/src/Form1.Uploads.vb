@@ -14,7 +14,7 @@ Partial Public Class Form1
     Public Sub prepaidUploadusedtimeRoutine()
         Dim myTCPclient As New TcpClient
         Try
-            myTCPclient.Connect(str_ipno, int_potNo)
+            myTCPclient.Connect(str_ipno, int_portNo)
             myTCPclient.ReceiveTimeout = 5000
         Catch
             If "Prepaid" = strmode Then
@@ -97,7 +97,7 @@ Partial Public Class Form1
             Dim myTCPclient As New TcpClient
 
             Try
-                myTCPclient.Connect(str_ipno, int_potNo)
+                myTCPclient.Connect(str_ipno, int_portNo)
                 myTCPclient.ReceiveTimeout = 5000
             Catch
                 If "Debtor" = strmode Then
@@ -182,7 +182,7 @@ Partial Public Class Form1
         'It needs to connect to the livemonitor.
         Dim myTCPclient As New TcpClient
         Try
-            myTCPclient.Connect(str_ipno, int_potNo)
+            myTCPclient.Connect(str_ipno, int_portNo)
             myTCPclient.ReceiveTimeout = 5000
         Catch
             If "Contractor" = strmode Then
@@ -287,7 +287,7 @@ Partial Public Class Form1
 
         Dim myTCPclient As New TcpClient
         Try
-            myTCPclient.Connect(str_ipno, int_potNo)
+            myTCPclient.Connect(str_ipno, int_portNo)
         Catch
             Exit Function
         End Try
@@ -321,7 +321,7 @@ Partial Public Class Form1
     Public Function ContractMakeAddtimeZero() As Boolean
         Dim myTCPclient As New TcpClient
         Try
-            myTCPclient.Connect(str_ipno, int_potNo)
+            myTCPclient.Connect(str_ipno, int_portNo)
         Catch
             Exit Function
         End Try
@@ -423,7 +423,7 @@ Partial Public Class Form1
     Public Sub LogoffPrepaid()
         Dim myTCPclient As New TcpClient
         Try
-            myTCPclient.Connect(str_ipno, int_potNo)
+            myTCPclient.Connect(str_ipno, int_portNo)
         Catch
             'If server is not anvailable, ignore. This is for a fallback condition
             Exit Sub
@@ -473,7 +473,7 @@ Partial Public Class Form1
     Public Sub LogoffContract()
         Dim myTCPclient As New TcpClient
         Try
-            myTCPclient.Connect(str_ipno, int_potNo)
+            myTCPclient.Connect(str_ipno, int_portNo)
         Catch
             'If server is not anvailable, ignore. This is for a fallback condition
             Exit Sub
@@ -510,7 +510,7 @@ Partial Public Class Form1
     Public Sub logoffDebtor()
         Dim myTCPclient As New TcpClient
         Try
-            myTCPclient.Connect(str_ipno, int_potNo)
+            myTCPclient.Connect(str_ipno, int_portNo)
         Catch
             'If server is not anvailable, ignore. This is for a fallback condition
             Exit Sub
@@ -562,7 +562,7 @@ Partial Public Class Form1
         'no longer logged on into the system as admiinistrator, but as a normal user
         Dim myTCPclient As New TcpClient
         Try
-            myTCPclient.Connect(str_ipno, int_potNo)
+            myTCPclient.Connect(str_ipno, int_portNo)
             myTCPclient.Close()
             lblfeedback.Text = "Can't unblock if server is running!"
             TimerDeletefeedback.Enabled = True

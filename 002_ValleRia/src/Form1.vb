@@ -128,9 +128,9 @@ Partial Public Class Form1
         getServerIPandPortNo()
 
         Try
-            ' The client listens one port above int_potNo, so a port number of 5000 means this PC
+            ' The client listens one port above int_portNo, so a port number of 5000 means this PC
             ' listens on 5001.
-            Listener = New TcpListener(int_potNo + 1)
+            Listener = New TcpListener(int_portNo + 1)
             ' If the port is already taken, Start throws and the empty Catch swallows it. The
             ' client then keeps running without listening for the server.
             Listener.Start()

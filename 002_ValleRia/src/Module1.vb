@@ -2,7 +2,7 @@ Module Module1
 
     'Connection to the cafe server, read from tblClientSettings.
     Public str_ipno As String
-    Public int_potNo As Integer
+    Public int_portNo As Integer
     Public int_closeApplications As Integer
 
     'Session state shared by the forms.
@@ -49,7 +49,7 @@ Module Module1
         Dim oClientData As New ClsMDBConn
         Dim astr As Array = oClientData.getClientData
         str_ipno = astr(1)
-        int_potNo = Val(astr(2))
+        int_portNo = Val(astr(2))
         int_closeApplications = Val(astr(5))
     End Sub
 
