@@ -475,21 +475,21 @@ Partial Public Class Form1
             End If
 
             ' Also catches negative values when a tick runs late.
-            If newtime <= 0.0E+00 Then
+            If newtime <= 0 Then
                 Returntologinscreen()
                 TimerUploadusedTime.Enabled = False
             End If
 
             ' Uploads start only on a tick that falls exactly on elapsed second 10.
-            If DateDiff("s", starttime, Now) = 10.0E+00 Then
+            If DateDiff("s", starttime, Now) = 10 Then
                 TimerUploadusedTime.Enabled = True
             End If
 
             ' Splits seconds into "hh:mm ss". Example: 3720 gives 1 h, (3720-3600)/60 = 2 min, 0
             ' s, shown as "01:02 00".
-            hours = Fix(newtime / 3.6E+03) 'hours
-            minutes = Fix((newtime - (hours * 3.6E+03)) / 6.0E+01) 'minutes
-            seconds = newtime - (hours * 3.6E+03) - (minutes * 6.0E+01) 'seconds
+            hours = Fix(newtime / 3600) 'hours
+            minutes = Fix((newtime - (hours * 3600)) / 60) 'minutes
+            seconds = newtime - (hours * 3600) - (minutes * 60) 'seconds
 
             hhmmssformat = Format(hours, "00") & ":" & Format(minutes, "00") & " " & Format(seconds, "00")
 
@@ -498,7 +498,7 @@ Partial Public Class Form1
                 Me.Text = hhmmssformat
                 ' The warnings fire only if a tick lands on exactly 300 or 120 seconds left. A
                 ' skipped second skips that warning.
-                If newtime = 3.0E+02 Then
+                If newtime = 300 Then
 
                     Dim frmviewpicture As frmSplash
                     frmviewpicture = New frmSplash
@@ -507,7 +507,7 @@ Partial Public Class Form1
                     frmviewpicture.lblmesg.Text = "5 Minutes left!"
                     frmviewpicture.WindowState = FormWindowState.Normal
                     frmviewpicture.TopMost = True
-                ElseIf newtime = 12.0E+01 Then
+                ElseIf newtime = 120 Then
 
                     Dim frmviewpicture As frmSplash
                     frmviewpicture = New frmSplash
@@ -553,9 +553,9 @@ Partial Public Class Form1
             ' Byte count of this session plus the carried-over amount. It is divided by 1,000,000
             ' for display, so 2,500,000 shows as "2.5 MB".
             dbl_Newbytes = myPacketListenerClass.getTotalBytes + DinheritedMBfromPrevSession
-            hours = Fix(newtime / 3.6E+03) 'hours
-            minutes = Fix((newtime - (hours * 3.6E+03)) / 6.0E+01) 'minutes
-            seconds = newtime - (hours * 3.6E+03) - (minutes * 6.0E+01) 'seconds
+            hours = Fix(newtime / 3600) 'hours
+            minutes = Fix((newtime - (hours * 3600)) / 60) 'minutes
+            seconds = newtime - (hours * 3600) - (minutes * 60) 'seconds
             hhmmssformat = Format(hours, "00") & ":" & Format(minutes, "00") & " " & Format(seconds, "00")
 
 
@@ -576,7 +576,7 @@ Partial Public Class Form1
 
             End If
 
-            If DateDiff("s", starttime, Now) = 10.0E+00 Then
+            If DateDiff("s", starttime, Now) = 10 Then
                 TimerUploadusedTime.Enabled = True
             End If
 
@@ -585,11 +585,11 @@ Partial Public Class Form1
 
                 If str_Pricestructuretype <> "1" Then
                     ' The cost functions take minutes, so 90 seconds is passed as 1.5.
-                    dbl_Cost = myclsgen.getOptionCost(str_Pricestructuretype, newtime / 60.0E+00, dbl_firstMin, dbl_firstCost, _
+                    dbl_Cost = myclsgen.getOptionCost(str_Pricestructuretype, newtime / 60, dbl_firstMin, dbl_firstCost, _
                                                      dbl_fixedratecost, dbl_fixedratemin, dbldiscountSec, gdbl_r1A, gdbl_r1B, gdbl_r2A, gdbl_r2B, _
                                                      gdbl_r3A, gdbl_r3B, gdbl_r4A, gdbl_r4B, gdbl_r5A, gdbl_r5B, gdbl_r6A, gdbl_r6B, g_optBFixedCost, g_optBfixedMin, g_optBDiscountSeconds)
 
-                    dbl_costMB = 0.0E+00
+                    dbl_costMB = 0
 
                     Me.Text = hhmmssformat & " /Password:" & Trim(txtTop.Text)
                     Me.lbltime.Text = Me.hhmmssformat
@@ -597,13 +597,13 @@ Partial Public Class Form1
                     lblbandwith.Text = Format(dbl_Newbytes / 1000000, "#0.0") & " MB"
                     ' Takes elapsed minutes and decimal MB against the free-download block and
                     ' penalty settings.
-                    dbl_Calculatedbandwithcost = myclsgen.CalculatebandwithCost(newtime / 6.0E+01, dbl_Newbytes / 1000000, _
+                    dbl_Calculatedbandwithcost = myclsgen.CalculatebandwithCost(newtime / 60, dbl_Newbytes / 1000000, _
                      g_AllowedfreedownloadBlockMin, g_AllowedfreedownloadMB, g_PenaltyChargeforExceeding)
                     lblbandwithcost.Text = g_str_currency & " " & Format(dbl_Calculatedbandwithcost, "#0.00")
                     lbltotalcost.Text = g_str_currency & " " & Format(dbl_Cost + dbl_Calculatedbandwithcost, "#0.00")
                 Else
                     Me.Text = hhmmssformat & " /Password:" & Trim(txtTop.Text)
-                    btnadvert.Text = Format((myPacketListenerClass.getTotalBytes + DinheritedMBfromPrevSession) / 1.0E+06, "#0.0") & " MB"
+                    btnadvert.Text = Format((myPacketListenerClass.getTotalBytes + DinheritedMBfromPrevSession) / 1000000, "#0.0") & " MB"
 
                 End If
             End If
