@@ -525,9 +525,6 @@ Partial Public Class Form1
 
 		Dim EvlaTra_GenericMDBConn As New ClsMDBConn
 
-		Dim blmayclickprocess As Boolean = False
-
-		Dim bl_checkwindowspower As Boolean = False
 		Do Until False = True
 			Dim socket As System.Net.Sockets.Socket
 

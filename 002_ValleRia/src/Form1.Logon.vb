@@ -94,8 +94,6 @@ Partial Public Class Form1
 
     Public Sub SetCoverscreen()
         Try
-            Dim tempMode As String
-            tempMode = strmode
             g_newtime = 0
             bl_logoff = True
             Timer400.Enabled = True

@@ -50,8 +50,7 @@ Partial Public Class Form1
                     If UCase(msg.Substring(0, msg.IndexOf(","))) = UCase("Addtime") Then
                         DsessiontimeUpdate = CDbl(UCase(msg.Substring(msg.IndexOf(",") + 1))) + DsessiontimeUpdate
                         'Makesure addtime is back to zero
-                        Dim chec As Boolean
-                        chec = PrepaidMakeAddtimeZero()
+                        PrepaidMakeAddtimeZero()
                         Exit Do
                     ElseIf UCase(msg) = UCase("LLogoff,LLogoff") Then
                         'Log the client off.
@@ -120,10 +119,8 @@ Partial Public Class Form1
                 myStream = myTCPclient.GetStream()
                 myWriter = New BinaryWriter(myStream)
                 'Send another message back to the server window.
-                Dim tmr_getcost As Double
-                tmr_getcost = newtime
                 'ending message with dzin tells the server that teh whole message has been sent
-                Dgetmsg = Trim(txtTop.Text) & "," & SystemInformation.ComputerName & "," & tmr_getcost & "," & dbl_Newbytes & "," & int_BWpages & "," & int_Colourpages & "," & dbl_Cost & "," & dbl_Calculatedbandwithcost & ","
+                Dgetmsg = Trim(txtTop.Text) & "," & SystemInformation.ComputerName & "," & newtime & "," & dbl_Newbytes & "," & int_BWpages & "," & int_Colourpages & "," & dbl_Cost & "," & dbl_Calculatedbandwithcost & ","
 
                 dbl_Amntwrittentoserver = dbl_Cost + dbl_Calculatedbandwithcost
                 dbl_MBwrittentoserver = dbl_Newbytes
@@ -229,8 +226,7 @@ Partial Public Class Form1
                         DsessionMBUpdate = CDbl(msg) + DsessionMBUpdate
 
                         'Makesure addtime is back to zero
-                        Dim chec As Boolean
-                        chec = ContractMakeAddtimeZero()
+                        ContractMakeAddtimeZero()
                         Exit Do
                     ElseIf UCase(msg) = UCase("LLogoff,LLogoff") Then
                         'Log the client off.

@@ -109,12 +109,10 @@ Partial Public Class Form1
         'This call is required by the Windows Form Designer.
         InitializeComponent()
 
-        Dim S1b As Boolean
-
         ' This entry under the machine-wide Run key makes Windows start "Run ValleRia.exe" from
         ' the startup folder at logon. The value name ends in a space, and a name without the
         ' space would be a separate entry.
-        S1b = WriteToRegistry(RegistryHive.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Run", "RunValleRia ", Application.StartupPath & "\Run ValleRia.exe")
+        WriteToRegistry(RegistryHive.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Run", "RunValleRia ", Application.StartupPath & "\Run ValleRia.exe")
 
         Try
         Catch localexp As ApplicationException

@@ -8,7 +8,6 @@ Public Class ClsMDBConn
         Dim int_rows As Integer
         Dim dt As New DataTable
         Dim ds As DataSet
-        Dim Rnd1 As New Random
 
         Try
 
@@ -54,7 +53,6 @@ Public Class ClsMDBConn
         Dim int_rows As Integer
         Dim dt As New DataTable
         Dim ds As DataSet
-        Dim Rnd1 As New Random
         ' ar(7) gives eight slots, 0 to 7. Slot 7 is never filled and stays Nothing.
         Dim ar(7) As String
 
