@@ -318,18 +318,18 @@ Partial Public Class Form1
         Dim ss As String
 
         Try
-            ' Clamped so the count of repeated titles from refillList1 never gives more than eight
-            ' further passes.
+            ' Clamped so the count of repeated titles from refillWindowTitles never gives more than
+            ' eight further passes.
             If int_Repeatcounter > 9 Then int_Repeatcounter = 9
             int_Repeatcounter = int_Repeatcounter - 1
-            ' If myarray was never filled, this throws and the outer Catch returns with nothing
+            ' If windowTitles was never filled, this throws and the outer Catch returns with nothing
             ' closed.
-            Dim arrayLength As Integer = myarray.Length
+            Dim arrayLength As Integer = windowTitles.Length
             If arrayLength > 0 Then
-                ' Starts at 1 because refillList1 stores titles from index 1; index 0 is never
-                ' set.
+                ' Starts at 1 because refillWindowTitles stores titles from index 1; index 0 is
+                ' never set.
                 For i = 1 To arrayLength - 1
-                    ss = myarray.GetValue(i)
+                    ss = windowTitles.GetValue(i)
                     Dummy = FindWindow(vbNullString, ss)
 
                     ' Any title other than "Start" passes this test, because the Or terms after
@@ -365,12 +365,12 @@ Partial Public Class Form1
 nexti:
                 Next i
             End If
-            ' refillList1 resets int_Repeatcounter to a fresh count of repeated titles, so
+            ' refillWindowTitles resets int_Repeatcounter to a fresh count of repeated titles, so
             ' recursion continues only while repeats are still seen. int_RecursionCounter is only
             ' ever increased here, so at most six extra passes run over the form's lifetime.
             If int_Repeatcounter > 0 And int_RecursionCounter < 6 Then
                 int_RecursionCounter = 1 + int_RecursionCounter
-                refillList1()
+                refillWindowTitles()
                 CloseallOpenWindows()
 
             End If
@@ -388,10 +388,10 @@ nexti:
             If int_Repeatcounter > 9 Then int_Repeatcounter = 9
             int_Repeatcounter = int_Repeatcounter - 1
 
-            Dim arrayLength As Integer = myarray.Length
+            Dim arrayLength As Integer = windowTitles.Length
             If arrayLength > 0 Then
                 For i = 1 To arrayLength - 1
-                    ss = myarray.GetValue(i)
+                    ss = windowTitles.GetValue(i)
                     Dummy = FindWindow(vbNullString, ss)
 
                     If (ss <> "Start" Or ss = "Windows Sidebar" Or ss = "Slide Show" Or ss = "Feed Healines" Or ss = "Clock" Or ss = "AppBar Bullet") AndAlso Dummy <> 0 Then
@@ -416,7 +416,7 @@ nexti:
             End If
             If int_Repeatcounter > 0 And int_RecursionCounter < 6 Then
                 int_RecursionCounter = 1 + int_RecursionCounter
-                refillList1()
+                refillWindowTitles()
                 CloseallOpenWindowsB()
 
             End If
@@ -424,7 +424,7 @@ nexti:
         End Try
     End Sub
 
-    Public Sub refillList1()
+    Public Sub refillWindowTitles()
         Dim PrevTitle As String
         Dim Title As String
         Dim Dummy As Integer
@@ -470,8 +470,8 @@ nexti:
                                     int_Index = 1 + int_Index
                                     ' The array grows but is never shrunk, so titles from an
                                     ' earlier, longer fill stay at higher indexes.
-                                    ReDim Preserve myarray(int_Index)
-                                    myarray.SetValue(Title, int_Index)
+                                    ReDim Preserve windowTitles(int_Index)
+                                    windowTitles.SetValue(Title, int_Index)
 
                                 End If
                             End If

@@ -582,11 +582,11 @@ Partial Public Class Form1
             int_RecursionCounter = 0
             int_Repeatcounter = 0
 
-            refillList1()
+            refillWindowTitles()
             CloseallOpenWindows()
             int_RecursionCounter = 0
             int_Repeatcounter = 0
-            refillList1()
+            refillWindowTitles()
             CloseallOpenWindowsB()
         End If
     End Function

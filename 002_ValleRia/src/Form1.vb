@@ -14,7 +14,7 @@ Imports System.Char
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
-    Dim myarray() As String
+    Dim windowTitles() As String
     Dim bl_warnaboutMB As Boolean = True
 
     Dim strmode As String
