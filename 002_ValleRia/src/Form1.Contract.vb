@@ -530,7 +530,7 @@ Partial Public Class Form1
 
 			Dim br As System.IO.BinaryReader
 			Dim p_thrd As System.Threading.Thread
-			Dim ptr_str_Message, ptr_str_buff As String
+			Dim str_Message, str_buff As String
 			Dim response As Integer
 			Dim netst As System.Net.Sockets.NetworkStream
 			Dim bw As System.IO.BinaryWriter
@@ -543,24 +543,24 @@ Partial Public Class Form1
 				bw = New System.IO.BinaryWriter(netst)
 
 				Do While Not StopListener
-					ptr_str_buff = br.ReadString()
-					If ptr_str_buff = "" Then
+					str_buff = br.ReadString()
+					If str_buff = "" Then
 						Exit Do
 					Else
 						Dim intlen As Integer
-						intlen = ptr_str_buff.Length
-						ptr_str_Message = ptr_str_buff.Substring(intlen - 4)
-						If ptr_str_Message = "noah" And Array.IndexOf(Net.Dns.GetHostAddresses(str_ipno), CType(socket.RemoteEndPoint, Net.IPEndPoint).Address) >= 0 Then
+						intlen = str_buff.Length
+						str_Message = str_buff.Substring(intlen - 4)
+						If str_Message = "noah" And Array.IndexOf(Net.Dns.GetHostAddresses(str_ipno), CType(socket.RemoteEndPoint, Net.IPEndPoint).Address) >= 0 Then
 							bl_checkIT = True
 						Else
 							bl_checkIT = False
 						End If
-						ptr_str_buff = ptr_str_buff.Remove(intlen - 4, 4)
-						intlen = ptr_str_buff.Length
+						str_buff = str_buff.Remove(intlen - 4, 4)
+						intlen = str_buff.Length
 						If bl_checkIT = True Then
 							SyncLock p_thrd
-								response = CType(ptr_str_buff.Substring(intlen - 2), Integer)
-								ptr_str_buff = ptr_str_buff.Remove(intlen - 2, 2)
+								response = CType(str_buff.Substring(intlen - 2), Integer)
+								str_buff = str_buff.Remove(intlen - 2, 2)
 
 								If response = 1 Then
 									'Windows close Logoff
@@ -575,7 +575,7 @@ Partial Public Class Form1
 									bl_rebootWindows = True
 									Exit Do
 								ElseIf response = 4 Then
-									bl_checkIT = EvlaTra_GenericMDBConn.ChangeClientOverridePSWD(ptr_str_buff)
+									bl_checkIT = EvlaTra_GenericMDBConn.ChangeClientOverridePSWD(str_buff)
 								End If
 							End SyncLock
 
